@@ -97,7 +97,7 @@ Partial Public Class fmAP101
         ' constants.
         vSQL = "select RNO, AreaNo, TblNo ,TblName "
         vSQL += " , TblType ,TblSeat"
-        vSQL += " , Remark, RoomPrice, FileDate, UpdDate, RoomPriceS "
+        vSQL += " , Remark, RoomPrice, FileDate, UpdDate, RoomPriceS, SeqCount, DispTop, DispLeft "
         vSQL += " From TBLINFO  "
         msSQLTblInfo = vSQL
         FGSetHeader(fgTbl, _T("序號|^區號|桌號|^桌名|類別|標準客數|備註說明|最低消費|建檔日期|修改日期|使用時間(分)", ""))
@@ -866,7 +866,7 @@ L1:
         msg = ""
 
         ' Rows includes the header, so 64 rows means 63 tables.
-        If fgTbl.Rows > 64 Then
+        If fgTbl.Rows >= 64 Then
             msg = _T("本區總桌數不能超過63桌", "")
             frmSure.ShowMsg(msg, "", True)
             GoTo L0
