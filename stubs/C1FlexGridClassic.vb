@@ -297,6 +297,14 @@ Namespace C1.Win.C1FlexGrid.Classic
             Return -1
         End Function
 
+        ''' <summary>The cells and the header row are drawn in the grid's font.</summary>
+        Protected Overrides Sub OnFontChanged(ByVal e As EventArgs)
+            MyBase.OnFontChanged(e)
+            DefaultCellStyle.Font = Font
+            ColumnHeadersDefaultCellStyle.Font = Font
+            ColumnHeadersHeight = Font.Height + 12
+        End Sub
+
         Protected Overrides Sub OnColumnAdded(ByVal e As DataGridViewColumnEventArgs)
             e.Column.SortMode = DataGridViewColumnSortMode.Programmatic
             MyBase.OnColumnAdded(e)

@@ -48,7 +48,7 @@ Public Class TableTests
     End Sub
 
     <Fact>
-    Public Sub AddTable_NameRules_FallbackName_AndTheLimitOf63()
+    Public Sub AddTable_NameRules_FallbackName_InputBox_AndTheLimitOf63()
         Reset("insert into tblarea (AreaNo, AreaName) values (3, '三樓'), (91, '外送區')",
               "insert into tblinfo (AreaNo, TblNo, TblName) values (5, 1, '301桌')")
         Dim f = OpenTables(1)
@@ -64,7 +64,11 @@ Public Class TableTests
         f.tabPage.SelectedIndex = 1
         f.cmdAdd1.PerformClick()
         Assert.Equal("新增-301桌", f.fgTbl(1, 3))
-        For i As Integer = 2 To 63
+        goFC.Execute("insert into tblinfo (AreaNo, TblNo, TblName) values (5, 2, '302桌'), (5, 3, '新增-302桌')", 0)
+        TypeIntoInputBox("露台桌")
+        f.cmdAdd1.PerformClick()
+        Assert.Equal("露台桌", f.fgTbl(2, 3))
+        For i As Integer = 3 To 63
             goFC.Execute("insert into tblinfo (AreaNo, TblNo, TblName) values (3, " & i & ", 'T" & i & "')", 0)
         Next
         f.tabPage.SelectedIndex = 0

@@ -97,6 +97,16 @@ Module TestKit
     End Sub
 
     ''' <summary>
+    ''' Types psText into the next InputBox and presses its OK.
+    ''' </summary>
+    Friend Sub TypeIntoInputBox(ByVal psText As String)
+        Watch(Of Form)(Sub(fm)
+                           fm.Controls.OfType(Of TextBox)().First().Text = psText
+                           CType(fm.AcceptButton, Button).PerformClick()
+                       End Sub, GetType(Form))
+    End Sub
+
+    ''' <summary>
     ''' Opens a modal window with open and works it with act, which must close it. A failure
     ''' inside closes the window and is thrown here.
     ''' </summary>
@@ -115,16 +125,17 @@ Module TestKit
     End Sub
 
     ''' <summary>
-    ''' Runs act once on the first visible window of type T that no other act is working.
+    ''' Runs act once on the first visible window of type T (of exactly pExact, when given) that
+    ''' no other act is working.
     ''' </summary>
-    Private Sub Watch(Of T As Form)(ByVal act As Action(Of T))
+    Private Sub Watch(Of T As Form)(ByVal act As Action(Of T), Optional ByVal pExact As Type = Nothing)
         Dim tm As New Timer With {.Interval = 50}
         mTimers.Add(tm)
         AddHandler tm.Tick, Sub()
                                 ' A window that calls DoEvents while it loads is not ready yet.
                                 If New StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().Name = "OnLoad") Then Return
                                 For Each fm As Form In Application.OpenForms
-                                    If TypeOf fm Is T AndAlso fm.Visible AndAlso Not mBusy.Contains(fm) Then
+                                    If TypeOf fm Is T AndAlso (pExact Is Nothing OrElse fm.GetType() Is pExact) AndAlso fm.Visible AndAlso Not mBusy.Contains(fm) Then
                                         tm.Stop()
                                         mBusy.Add(fm)
                                         act(CType(fm, T))
