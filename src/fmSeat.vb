@@ -88,9 +88,9 @@ ERR_HANDLE:
         rs = goFC.Execute(vSQL, 0)
 
         iIDX = 0
-        Do Until rs.EOF
+        Do Until rs.EOF Or iIDX >= Me.tabPage.TabPages.Count
             ' Each TBLAREA row, in AreaNo order, takes the next tab page. The form holds only ten
-            ' pages.
+            ' pages, so areas past the tenth are not shown.
             pg = CType(Me.tabPage.TabPages(iIDX), C1.Win.C1Command.C1DockingTabPage)
             pg.Text = rs("AreaName") & ""
             pg.Tag = rs("AreaNo") & ""
@@ -194,9 +194,14 @@ ERR_HANDLE:
         Dim iCount As Integer, tbl As TBLINFO, iAreaNo As Integer
         If pPage.Tag = "" Then Exit Sub
         iAreaNo = Val(pPage.Tag)
-        ' Old buttons are cleared first, so that reloading after a reset does not stack
-        ' duplicates.
+        ' Old buttons are cleared and disposed first, so that reloading after a reset does not
+        ' stack duplicates.
+        Dim vOldCtls(pPage.Controls.Count - 1) As Control
+        pPage.Controls.CopyTo(vOldCtls, 0)
         pPage.Controls.Clear()
+        For Each vOldCtl As Control In vOldCtls
+            vOldCtl.Dispose()
+        Next
         DoEvents()
         vSQL = "select * from tblinfo where areano = " & iAreaNo
         vSQL = vSQL & " order by tblno "

@@ -34,6 +34,15 @@ Public Class SeatTests
                 Assert.Equal(New Point(246, 23), Btn(s, "10桌").Location)
                 s.cmdExit.PerformClick()
             End Sub)
+        ' Eleven areas: the map opens with its ten pages.
+        For i = 1 To 8
+            f.cmdAddArea.PerformClick()
+        Next
+        Drive(Of fmSeat)(Sub() f.cmdSeat.PerformClick(),
+            Sub(s)
+                Assert.Equal("第12區", s.tabPage.TabPages(9).Text)
+                s.cmdExit.PerformClick()
+            End Sub)
     End Sub
 
     <Fact>
