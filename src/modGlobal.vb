@@ -17,7 +17,6 @@ Module modGlobal
     ''' </summary>
     Public Sub Main()
         gUserID = Environment.UserName
-        gCalendar = "yyyy-MM-dd"
         gLOGFile = App.Path & "\" & App.EXEName & ".log"
         gERRFile = App.Path & "\" & App.EXEName & ".err"
         Application.EnableVisualStyles()
