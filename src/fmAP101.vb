@@ -88,8 +88,8 @@ Partial Public Class fmAP101
         fgArea.ExplorerBar = C1.Win.C1FlexGrid.Classic.ExplorerBarSettings.flexExSort
         fgArea.AutoSize(0, fgArea.Cols - 1)
 
-        fgArea.ColWidth(1) = 70
-        fgArea.ColWidth(2) = 100
+        fgArea.ColWidth(FGAREA_AreaNo) = 70
+        fgArea.ColWidth(FGAREA_AreaName) = 100
         ' Set after AutoSize and the widths, this freezes the RNo column.
         fgArea.FixedCols = 1
 
@@ -109,9 +109,9 @@ Partial Public Class fmAP101
         fgTbl.AutoSize(0, fgTbl.Cols - 1)
 
         fgTbl.FixedCols = 1
-        fgTbl.ColWidth(3) = 120
-        ' Typing column 2 as Integer makes table-number sorting numeric, so 2 comes before 10.
-        fgTbl.ColDataType(2) = GetType(Integer)
+        fgTbl.ColWidth(FGTBL_TblName) = 120
+        ' Typing the table-number column as Integer makes its sorting numeric, so 2 comes before 10.
+        fgTbl.ColDataType(FGTBL_TblNo) = GetType(Integer)
 
         ' The designer opens on the table tab; this starts the form on the area tab instead.
         tabPage.SelectedIndex = 0
@@ -195,7 +195,7 @@ L1:
 
         FGLoad(fgTbl, fs)
         fgTbl.AutoSize(0, fgTbl.Cols - 1)
-        fgTbl.ColWidth(3) = 120
+        fgTbl.ColWidth(FGTBL_TblName) = 120
 
 L0:
         On Error Resume Next
@@ -239,7 +239,7 @@ L1:
             Case 1
                 iRow = fgArea.Row
                 If iRow >= 1 Then
-                    iAreaNo = ValFS(fgArea(iRow, 1))
+                    iAreaNo = ValFS(fgArea(iRow, FGAREA_AreaNo))
                     DisplayTbl(iAreaNo)
                 End If
 
@@ -281,7 +281,7 @@ L1:
 
 
         NewValue = fgArea.EditText
-        iRNo = Val(fgArea(e.Row, 0))
+        iRNo = Val(fgArea(e.Row, FGAREA_RNO))
         oldvalue = fgArea(e.Row, e.Col)
 
         If oldvalue = NewValue Then
@@ -420,9 +420,9 @@ L1:
         If iRow < 1 Then GoTo L0
 
         iRow = fgArea.Row
-        iRNO = fgArea(iRow, 0)
-        iAreaNo = fgArea(iRow, 1)
-        AreaName = fgArea(iRow, 2)
+        iRNO = fgArea(iRow, FGAREA_RNO)
+        iAreaNo = fgArea(iRow, FGAREA_AreaNo)
+        AreaName = fgArea(iRow, FGAREA_AreaName)
 
         Me.Enabled = False
 
@@ -551,14 +551,14 @@ L1:
         End If
 
 
-        iTblNo = ValFS(fgTbl(iRow, 2))
+        iTblNo = ValFS(fgTbl(iRow, FGTBL_TblNo))
         tTbl = New TBLINFO(goFC)
         tTbl.TblNo = -1
 
-        ' FindRow searches column 2, the table number, from row 1. If every number up to 99 is
+        ' FindRow searches the table-number column from row 1. If every number up to 99 is
         ' taken, TblNo stays -1 and nothing is added.
         For iLoop As Integer = iTblNo + 1 To 99
-            iFoundRow = fgTbl.FindRow(CStr(iLoop), 1, 2)
+            iFoundRow = fgTbl.FindRow(CStr(iLoop), 1, FGTBL_TblNo)
             If iFoundRow < 1 Then
                 tTbl.TblNo = iLoop
                 Exit For
@@ -567,9 +567,9 @@ L1:
 
         If tTbl.TblNo < 0 Then GoTo L0
 
-        iRNo = fgTbl(iRow, 0)
-        tTbl.AreaNo = fgTbl(iRow, 1)
-        tblname = fgTbl(iRow, 3)
+        iRNo = fgTbl(iRow, FGTBL_RNo)
+        tTbl.AreaNo = fgTbl(iRow, FGTBL_AreaNo)
+        tblname = fgTbl(iRow, FGTBL_TblName)
 
         vSQL = msSQLTblInfo & " Where TblName = " & QuotStr(tblname, False)
         tfs = goFC.Execute(vSQL, 0)
@@ -784,7 +784,7 @@ L1:
         cmd = cmd & _T("確定要刪除選取資料嗎?", "")
         ' The prompt shows only the current row's RNo, plus the total count when more than one row
         ' is selected.
-        cmd = cmd & vbCrLf & _T("序號:", "") & fgTbl(iRow, 0)
+        cmd = cmd & vbCrLf & _T("序號:", "") & fgTbl(iRow, FGTBL_RNo)
         If iSelectRows > 1 Then
             cmd = cmd & _T("(共", "") & iSelectRows & _T("筆)", "")
         End If
@@ -795,13 +795,13 @@ L1:
         Me.Enabled = False
         ' The area number used for the log and for the reload comes from the current row on the
         ' area tab.
-        iAreaNo = ValFS(fgArea(fgArea.Row, 1))
+        iAreaNo = ValFS(fgArea(fgArea.Row, FGAREA_AreaNo))
 
         For i = 1 To fgTbl.Rows - 1
             If fgTbl.IsSelected(i) Then
-                iRNO = fgTbl(i, 0)
-                iTblNo = fgTbl(i, 2)
-                tblname = fgTbl(i, 3)
+                iRNO = fgTbl(i, FGTBL_RNo)
+                iTblNo = fgTbl(i, FGTBL_TblNo)
+                tblname = fgTbl(i, FGTBL_TblName)
                 cmd = _T("刪除桌號:", "") & tblname & ", AreaNo:" & iAreaNo & ", TblNo:" & iTblNo
                 ' Each deletion is logged before its DELETE runs.
                 WriteAPLog(App.EXEName, _T("桌號設定", ""), cmd, Nothing)
@@ -861,8 +861,8 @@ L1:
         Dim ttbl As TBLINFO
 
         lblMsg.Text = ""
-        iAreaNo = ValFS(fgArea(fgArea.Row, 1))
-        AreaName = fgArea(fgArea.Row, 2)
+        iAreaNo = ValFS(fgArea(fgArea.Row, FGAREA_AreaNo))
+        AreaName = fgArea(fgArea.Row, FGAREA_AreaName)
         msg = ""
 
         ' Rows includes the header, so 64 rows means 63 tables.
@@ -876,7 +876,7 @@ L1:
         newTblNo = 0
         iLoop = 0
         For iLoop = 1 To 99
-            TblNo = fgTbl.FindRow(CStr(iLoop), 1, 2)
+            TblNo = fgTbl.FindRow(CStr(iLoop), 1, FGTBL_TblNo)
             If TblNo < 1 Then
                 newTblNo = iLoop
                 Exit For
@@ -1052,11 +1052,11 @@ L1:
     End Sub
 
     ''' <summary>
-    ''' Columns 0, 8 and 9 are RNo, FileDate and UpdDate, which stay read-only.
+    ''' RNo, FileDate and UpdDate stay read-only.
     ''' </summary>
     Private Sub fgTbl_BeforeEdit(sender As Object, e As C1.Win.C1FlexGrid.RowColEventArgs) Handles fgTbl.BeforeEdit
         Select Case e.Col
-            Case 0, 8, 9
+            Case FGTBL_RNo, FGTBL_FileDate, FGTBL_UpdDate
                 e.Cancel = True
             Case Else
         End Select
@@ -1095,7 +1095,7 @@ L1:
         Dim msg As String = ""
 
         newValue = fgTbl.EditText
-        iRNo = ValFS(fgTbl(e.Row, 0))
+        iRNo = ValFS(fgTbl(e.Row, FGTBL_RNo))
         oldvalue = fgTbl(e.Row, e.Col)
 
         If oldvalue = newValue Then
@@ -1121,7 +1121,7 @@ L1:
                     End If
 
                     ' Table numbers must be unique within the area shown in the row's area column.
-                    vSQL = "Select * From tblinfo Where AreaNo = " & ValFS(fgTbl(e.Row, 1)) & " And TblNo = " & ValFS(newValue)
+                    vSQL = "Select * From tblinfo Where AreaNo = " & ValFS(fgTbl(e.Row, FGTBL_AreaNo)) & " And TblNo = " & ValFS(newValue)
                     tfs = goFC.Execute(vSQL, 0)
                     If tfs.EOF = False Then
                         msg = _T("有重覆桌號!!", "")
