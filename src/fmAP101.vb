@@ -275,7 +275,7 @@ L1:
         On Error GoTo L1
 
         Dim iRNo As Integer
-        Dim NewValue, oldvalue, iDate As String
+        Dim NewValue, oldvalue, sDate As String
         Dim iOldAreaNo As Integer
         Dim tfs As FitsRS
 
@@ -330,8 +330,8 @@ L1:
             vSQL = "Select UpdDate From TBLAreA "
             vSQL = vSQL & " WHERE RNo = " & iRNo
             tfs = goFC.Execute(vSQL, 0)
-            iDate = tfs("UpdDate")
-            fgArea(fgArea.Row, FGAREA_UpdDate) = iDate
+            sDate = tfs("UpdDate")
+            fgArea(fgArea.Row, FGAREA_UpdDate) = sDate
 
         End If
 
@@ -413,7 +413,7 @@ L1:
 
         Dim iRow, iAreaNo, iRNO As Integer
         Dim AreaName As String
-        Dim iRowResult As Boolean
+        Dim bSure As Boolean
 
         iRow = fgArea.Row
         ' Row 0 is the header, so nothing is deleted unless a data row is current.
@@ -429,9 +429,9 @@ L1:
         Dim msg As String = "RNo:" & iRNO & vbCrLf & "AreaNo:" & iAreaNo & vbCrLf & _
                "AreaName:" & AreaName & vbCrLf & "確定要刪除本區所有桌號嗎?"
 
-        iRowResult = frmSure.Sure(msg, "", "", "")
+        bSure = frmSure.Sure(msg, "", "", "")
 
-        If iRowResult = False Then
+        If bSure = False Then
             Me.Enabled = True
             Exit Sub
         End If
@@ -469,36 +469,35 @@ L1:
     End Sub
 
     ''' <summary>
-    ''' Toggles a table's hidden flag, stored as Remark "X" for hidden or empty otherwise. iTblNo
-    ''' holds the RNo column.
+    ''' Toggles a table's hidden flag, stored as Remark "X" for hidden or empty otherwise.
     ''' </summary>
     Private Sub cmdHideTbl_Click(sender As Object, e As EventArgs) Handles cmdHideTbl.Click
 
         On Error GoTo L1
 
-        Dim iTblNo As Integer
+        Dim iRNo As Integer
         Dim iRow As Integer
 
         Dim msg As String = ""
         Dim cmd As String = ""
-        Dim newName As String
+        Dim newRemark As String
 
         iRow = fgTbl.Row
         If iRow < 1 Then Exit Sub
-        iTblNo = ValFS(fgTbl(iRow, FGTBL_RNo))
-        newName = fgTbl(iRow, FGTBL_Remark)
-        If newName = "X" Then
-            newName = ""
+        iRNo = ValFS(fgTbl(iRow, FGTBL_RNo))
+        newRemark = fgTbl(iRow, FGTBL_Remark)
+        If newRemark = "X" Then
+            newRemark = ""
         Else
-            newName = "X"
+            newRemark = "X"
         End If
 
-        vSQL = "UPDATE TBLINFO Set Remark = " & QuotStr(newName, False)
+        vSQL = "UPDATE TBLINFO Set Remark = " & QuotStr(newRemark, False)
         vSQL = vSQL & ", UpdDate = " & goFC.GetDateString
-        vSQL += "  WHERE RNo = " & iTblNo
+        vSQL += "  WHERE RNo = " & iRNo
         goFC.Execute(vSQL, 0)
 
-        fgTbl(iRow, FGTBL_Remark) = newName
+        fgTbl(iRow, FGTBL_Remark) = newRemark
 
         ' Moves to the next row so repeated clicks walk down the list.
         If iRow < fgTbl.Rows - 1 Then
@@ -677,7 +676,7 @@ L1:
         Dim tfs As FitsRS
         Dim iRNo As Integer
         Dim iRow, iCol As Integer
-        Dim newValue, iDate, msg As String
+        Dim newValue, sDate, msg As String
 
         msg = ""
         If fgTbl.Rows <= 1 Then
@@ -741,8 +740,8 @@ L1:
             ' The stored UpdDate is read back so the grid shows the database's value.
             vSQL = vSQL & " WHERE RNo = " & iRNo
             tfs = goFC.Execute(vSQL, 0)
-            iDate = tfs("UpdDate")
-            fgTbl(iRow, FGTBL_UpdDate) = iDate
+            sDate = tfs("UpdDate")
+            fgTbl(iRow, FGTBL_UpdDate) = sDate
         Next
 
 L0:
@@ -766,7 +765,7 @@ L1:
         Dim iRNO, iRow, iAreaNo As Integer
         Dim iSelectRows As Integer
         Dim msg, cmd As String
-        Dim iRowResult As Boolean
+        Dim bSure As Boolean
         Dim tblname As String
         Dim i As Integer
         Dim iTblNo As Integer
@@ -789,8 +788,8 @@ L1:
             cmd = cmd & _T("(共", "") & iSelectRows & _T("筆)", "")
         End If
 
-        iRowResult = frmSure.ShowMsg(cmd, "", True)
-        If iRowResult = False Then GoTo L0
+        bSure = frmSure.ShowMsg(cmd, "", True)
+        If bSure = False Then GoTo L0
 
         Me.Enabled = False
         ' The area number used for the log and for the reload comes from the current row on the
@@ -856,7 +855,7 @@ L1:
         Dim tfs As FitsRS
         Dim iAreaNo As Integer
         Dim msg, AreaName, TblName, cmd As String
-        Dim TblNo, iLoop As Integer
+        Dim iFoundRow, iLoop As Integer
         Dim newTblNo As Integer
         Dim ttbl As TBLINFO
 
@@ -872,12 +871,12 @@ L1:
             GoTo L0
         End If
 
-        TblNo = 0
+        iFoundRow = 0
         newTblNo = 0
         iLoop = 0
         For iLoop = 1 To 99
-            TblNo = fgTbl.FindRow(CStr(iLoop), 1, FGTBL_TblNo)
-            If TblNo < 1 Then
+            iFoundRow = fgTbl.FindRow(CStr(iLoop), 1, FGTBL_TblNo)
+            If iFoundRow < 1 Then
                 newTblNo = iLoop
                 Exit For
             End If
@@ -993,17 +992,17 @@ L1:
 
 
         Dim iRNo As Integer
-        Dim msg, newTblname As String
+        Dim msg, tblname As String
         Dim ttfs, tfs As FitsRS
         Dim iTblInfoSeqCount, iOrderHSeqCount As Integer
 
 
         iRNo = fgTbl(fgTbl.Row, FGTBL_RNo)
-        newTblname = fgTbl(fgTbl.Row, FGTBL_TblName)
+        tblname = fgTbl(fgTbl.Row, FGTBL_TblName)
 
         ' The lookup matches both RNo and the table name as shown in the grid. A row renamed since
         ' it was loaded finds no match and the method ends without a message.
-        vSQL = msSQLTblInfo & " WHERE RNo = " & iRNo & "  AND tblname = " & QuotStr(newTblname, False)
+        vSQL = msSQLTblInfo & " WHERE RNo = " & iRNo & "  AND tblname = " & QuotStr(tblname, False)
         ttfs = goFC.Execute(vSQL, 0)
         If ttfs.EOF Then Exit Sub
 
@@ -1012,7 +1011,7 @@ L1:
         vSQL = "SELECT Count(RNo) as CountSeq " & _
                 " FROM OrderH " & _
                 " Where OPDate is NULL " & _
-                " And TblName = " & QuotStr(newTblname, False) & " And (BillTime = '' or BillTime is NULL) "
+                " And TblName = " & QuotStr(tblname, False) & " And (BillTime = '' or BillTime is NULL) "
         tfs = goFC.Execute(vSQL, 0)
 
         iOrderHSeqCount = 0
@@ -1030,7 +1029,7 @@ L1:
         End If
 
         vSQL = "UPDATE TBLINFO Set SeqCount = " & CStr(iOrderHSeqCount) & _
-                                    " WHERE RNo = " & iRNo & "  AND tblname = " & QuotStr(newTblname, False)
+                                    " WHERE RNo = " & iRNo & "  AND tblname = " & QuotStr(tblname, False)
         goFC.Execute(vSQL, 0)
 
         msg = _T("重設番數為:", "") & CStr(iOrderHSeqCount)
@@ -1090,7 +1089,7 @@ L1:
         On Error GoTo L1
 
         Dim iRNo As Integer
-        Dim newValue, oldvalue, iDate As String
+        Dim newValue, oldvalue, sDate As String
         Dim tfs As FitsRS
         Dim msg As String = ""
 
@@ -1184,8 +1183,8 @@ L1:
             vSQL = "Select UpdDate From TBLInfo "
             vSQL = vSQL & " WHERE RNo = " & iRNo
             tfs = goFC.Execute(vSQL, 0)
-            iDate = tfs("UpdDate")
-            fgTbl(fgTbl.Row, FGTBL_UpdDate) = iDate
+            sDate = tfs("UpdDate")
+            fgTbl(fgTbl.Row, FGTBL_UpdDate) = sDate
         End If
 
 L0:
@@ -1251,10 +1250,10 @@ L1:
         Dim sVal As String
         On Error GoTo L1
         Dim msg As String = ""
-        Dim pn, URL, tblname As String
+        Dim pn, URL, sText As String
 
         pn = psPrinter
-        tblname = ""
+        sText = ""
 
         EP_Open(pn, hPrinter, 9600, 0)
         EP_Put(pn, hPrinter, BCMD_Reset())
@@ -1263,8 +1262,8 @@ L1:
         EP_Put(pn, hPrinter, BCMD_SetAlign(1))
         EP_Put(pn, hPrinter, BCMD_SetDHDW())
 
-        tblname = _T("桌號:", "") & psTblName & vbLf & vbLf
-        EP_Put(pn, hPrinter, tblname)
+        sText = _T("桌號:", "") & psTblName & vbLf & vbLf
+        EP_Put(pn, hPrinter, sText)
 
         URL = ""
         ' The base ordering URL comes from parameter MPOURL. When that parameter is missing or
@@ -1278,20 +1277,20 @@ L1:
         ' The name "MPO" prints the bare URL with no table id. Any other name is percent-encoded
         ' into the query, so "A 1" becomes "?tblid=A%201".
         If psTblName = "MPO" Then
-            tblname = sVal
+            sText = sVal
         Else
-            tblname = sVal & "?tblid=" & Uri.EscapeDataString(psTblName)
+            sText = sVal & "?tblid=" & Uri.EscapeDataString(psTblName)
         End If
 
-        EP_Put(pn, hPrinter, BCMD_QRCode(tblname, 6))
-        tblname = vbLf
-        EP_Put(pn, hPrinter, tblname)
+        EP_Put(pn, hPrinter, BCMD_QRCode(sText, 6))
+        sText = vbLf
+        EP_Put(pn, hPrinter, sText)
 
         ' Returns to normal size so the prompt line is not printed double size.
         EP_Put(pn, hPrinter, BCMD_SetSHSW(0, 0))
 
-        tblname = _T("請用手機掃描進行點餐", "") & vbLf & vbLf
-        EP_Put(pn, hPrinter, tblname)
+        sText = _T("請用手機掃描進行點餐", "") & vbLf & vbLf
+        EP_Put(pn, hPrinter, sText)
 
         EP_Put(pn, hPrinter, BCMD_CutV())
 

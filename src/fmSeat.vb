@@ -6,7 +6,7 @@ Public Class fmSeat
     Const MarginTop As Integer = 23
     Const MarginLeft As Integer = 32
     Const TopStep As Integer = 89
-    Const LeftStop As Integer = 107
+    Const LeftStep As Integer = 107
     Const ButtonWidth As Integer = 85
     Const ButtonHeight As Integer = 71
     Const RowCount As Integer = 9
@@ -236,7 +236,7 @@ ERR_HANDLE:
                 ' example, the 11th table (iCount = 10) lands at Top 23 + 1*89 = 112 and Left 32 +
                 ' 1*107 = 139.
                 obj.Top = CType(MarginTop + (Int(iCount / RowCount) * TopStep), Integer)
-                obj.Left = CType(MarginLeft + ((iCount Mod RowCount) * LeftStop), Integer)
+                obj.Left = CType(MarginLeft + ((iCount Mod RowCount) * LeftStep), Integer)
             Else
                 obj.Top = CType(tbl.DispTop, Integer)
                 obj.Left = CType(tbl.DispLeft, Integer)
