@@ -134,7 +134,6 @@ L1:
         On Error GoTo L1
 
         Dim msg As String = ""
-        Dim cmd As String = ""
 
         If FileExists(gLOGFile) = True Then
 
@@ -158,7 +157,6 @@ L1:
         On Error GoTo L1
 
         Dim msg As String = ""
-        Dim cmd As String = ""
 
         If FileExists(gERRFile) = True Then
 
@@ -185,8 +183,6 @@ L1:
         On Error GoTo L1
 
         Dim fs As FitsRS
-        Dim cmd As String = ""
-        Dim msg As String = ""
 
         vSQL = msSQLTblInfo
         vSQL = vSQL & " where areano = " & piAreaNo
@@ -226,8 +222,6 @@ L1:
 
         On Error GoTo L1
 
-        Dim msg As String = ""
-        Dim cmd As String = ""
         Dim iMode, iRow, iAreaNo As Integer
 
         iMode = tabPage.SelectedIndex
@@ -362,7 +356,6 @@ L1:
         Dim vMx As Integer
         Dim tTblArea As New TBLAREA(goFC)
         Dim tfs As FitsRS
-        Dim msg As String = ""
 
 
         ' The form is disabled while the database is written, and L0 re-enables it on success and
@@ -386,7 +379,6 @@ L1:
         vSQL = "Select RNo, AreaNo, AreaName, Remark "
         vSQL += " , FileDate, UpdDate"
         vSQL += " From TBLAREA Order By AreaNo "
-        tfs = goFC.Execute(vSQL, 0)
         FGLoad(fgArea, vSQL)
 
         ' The reload is ordered by AreaNo, so the new highest number is the last row.
@@ -419,7 +411,6 @@ L1:
         ' Row 0 is the header, so nothing is deleted unless a data row is current.
         If iRow < 1 Then GoTo L0
 
-        iRow = fgArea.Row
         iRNO = fgArea(iRow, FGAREA_RNO)
         iAreaNo = fgArea(iRow, FGAREA_AreaNo)
         AreaName = fgArea(iRow, FGAREA_AreaName)
@@ -478,8 +469,6 @@ L1:
         Dim iRNo As Integer
         Dim iRow As Integer
 
-        Dim msg As String = ""
-        Dim cmd As String = ""
         Dim newRemark As String
 
         iRow = fgTbl.Row
@@ -534,7 +523,6 @@ L1:
         Dim tTbl As TBLINFO
         Dim tblname, newName As String
         Dim msg As String = ""
-        Dim cmd As String = ""
 
         iRow = fgTbl.Row
         If iRow < 1 Then GoTo L0
@@ -779,7 +767,6 @@ L1:
 
         If iSelectRows < 1 Then GoTo L0
         cmd = ""
-        cmd = ""
         cmd = cmd & _T("確定要刪除選取資料嗎?", "")
         ' The prompt shows only the current row's RNo, plus the total count when more than one row
         ' is selected.
@@ -854,7 +841,7 @@ L1:
 
         Dim tfs As FitsRS
         Dim iAreaNo As Integer
-        Dim msg, AreaName, TblName, cmd As String
+        Dim msg, AreaName, TblName As String
         Dim iFoundRow, iLoop As Integer
         Dim newTblNo As Integer
         Dim ttbl As TBLINFO
@@ -873,7 +860,6 @@ L1:
 
         iFoundRow = 0
         newTblNo = 0
-        iLoop = 0
         For iLoop = 1 To 99
             iFoundRow = fgTbl.FindRow(CStr(iLoop), 1, FGTBL_TblNo)
             If iFoundRow < 1 Then
@@ -889,7 +875,7 @@ L1:
             GoTo L0
         End If
 
-        If Val(newTblNo) <= 0 Then GoTo L0
+        If newTblNo <= 0 Then GoTo L0
 
         TblName = ""
         ' Names depend on the area. Area 1 gives "5桌". Areas 2 to 9 prefix the area and a
@@ -1014,7 +1000,6 @@ L1:
                 " And TblName = " & QuotStr(tblname, False) & " And (BillTime = '' or BillTime is NULL) "
         tfs = goFC.Execute(vSQL, 0)
 
-        iOrderHSeqCount = 0
         If tfs.EOF Then
             iOrderHSeqCount = 0
         Else
@@ -1068,8 +1053,6 @@ L1:
     Private Sub fgTbl_Click(sender As Object, e As EventArgs) Handles fgTbl.Click
 
         On Error GoTo L1
-        Dim cmd As String = ""
-        Dim msg As String = ""
 
 L0:
         On Error Resume Next
@@ -1208,7 +1191,6 @@ L1:
 
     Private Sub cmdQRCode_Click(sender As Object, e As EventArgs) Handles cmdQRCode.Click
         On Error GoTo L1
-        Dim msg As String = ""
         Dim pn As String
         Dim tblname As String = ""
 
@@ -1249,8 +1231,7 @@ L1:
         Dim hPrinter As IntPtr
         Dim sVal As String
         On Error GoTo L1
-        Dim msg As String = ""
-        Dim pn, URL, sText As String
+        Dim pn, sText As String
 
         pn = psPrinter
         sText = ""
@@ -1265,7 +1246,6 @@ L1:
         sText = _T("桌號:", "") & psTblName & vbLf & vbLf
         EP_Put(pn, hPrinter, sText)
 
-        URL = ""
         ' The base ordering URL comes from parameter MPOURL. When that parameter is missing or
         ' blank, the built-in default is used instead.
         If goFC.GetParamValue("MPOURL", sVal) = False Then

@@ -1,7 +1,3 @@
-Imports vb = Microsoft.VisualBasic
-Imports System.Math
-Imports C1.Win.C1FlexGrid
-
 Public Class fmSeat
     Const MarginTop As Integer = 23
     Const MarginLeft As Integer = 32
@@ -13,7 +9,6 @@ Public Class fmSeat
 
     Private msMODE As String
     Private mSelectedTbl As TBLINFO
-    Dim _button As Button = Nothing
     Dim pos As MouseEventArgs = Nothing
     Public Sub New()
 
@@ -91,7 +86,7 @@ ERR_HANDLE:
         Do Until rs.EOF Or iIDX >= Me.tabPage.TabPages.Count
             ' Each TBLAREA row, in AreaNo order, takes the next tab page. The form holds only ten
             ' pages, so areas past the tenth are not shown.
-            pg = CType(Me.tabPage.TabPages(iIDX), C1.Win.C1Command.C1DockingTabPage)
+            pg = Me.tabPage.TabPages(iIDX)
             pg.Text = rs("AreaName") & ""
             pg.Tag = rs("AreaNo") & ""
             pg.TabVisible = True
@@ -222,12 +217,12 @@ ERR_HANDLE:
             If tbl.DispWidth <= 0 Then
                 obj.Width = ButtonWidth
             Else
-                obj.Width = CType(tbl.DispWidth, Integer)
+                obj.Width = tbl.DispWidth
             End If
             If tbl.DispHeight <= 0 Then
                 obj.Height = ButtonHeight
             Else
-                obj.Height = CType(tbl.DispHeight, Integer)
+                obj.Height = tbl.DispHeight
             End If
             ' Only DispTop decides whether a saved position exists. A Top of zero or less means
             ' unplaced, even if DispLeft is set.
@@ -238,8 +233,8 @@ ERR_HANDLE:
                 obj.Top = CType(MarginTop + (Int(iCount / RowCount) * TopStep), Integer)
                 obj.Left = CType(MarginLeft + ((iCount Mod RowCount) * LeftStep), Integer)
             Else
-                obj.Top = CType(tbl.DispTop, Integer)
-                obj.Left = CType(tbl.DispLeft, Integer)
+                obj.Top = tbl.DispTop
+                obj.Left = tbl.DispLeft
             End If
             iCount = iCount + 1
             ' An empty msMODE means layout mode, where tables can be dragged and resized. ShowTbl
